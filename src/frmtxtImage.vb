@@ -1,0 +1,74 @@
+Imports System.Drawing
+Imports System.Drawing.Imaging
+Imports System.Drawing.Text
+Imports System.Windows.Forms.Application
+Imports BITCONVERT
+
+Public Class frmtxtImage
+
+    Private Sub PicOrg_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PicOrg.DoubleClick
+        With opnfile
+            .ShowDialog()
+        End With
+
+        ' Cancelling keeps the previous FileName, so this only skips loading when no file has been
+        ' picked yet.
+        If Len(Trim(opnfile.FileName)) <> 0 Then
+
+            AutosizeImage(opnfile.FileName, PicOrg, PictureBoxSizeMode.AutoSize)
+        End If
+    End Sub
+
+    Sub MergImages()
+        ReSizeImage(PicOrg.Width, PicOrg.Height, PicOrg)
+
+        Dim picnew As New Bitmap("c:\NEWIMAGE.bmp")
+        Dim mergpic As New Bitmap(CInt(ListBox1.SelectedItem), 400)
+        Dim objgrpic As Graphics = Graphics.FromImage(mergpic)
+        objgrpic.FillRectangle(Brushes.White, New Rectangle(0, 0, CInt(ListBox1.SelectedItem), 400))
+        objgrpic.DrawImage(picnew, New Point(0, 400))
+        objgrpic.Dispose()
+        objgrpic = Nothing
+        mergpic.Save("c:\merge.bmp")
+        PictureBox1.Image = mergpic
+        picnew.Dispose()
+
+    End Sub
+
+
+    Private Sub btnMrege_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMrege.Click
+        Dim retVal As Integer = 1
+        Dim objg As Graphics
+        objg = PicMerge.CreateGraphics
+        objg.Clear(PicMerge.BackColor)
+        objg.Dispose()
+        PicMerge.Image = PicOrg.Image
+        ' With no width selected SelectedItem is Nothing, which CInt and CShort turn into 0.
+        PicMerge.Width = CInt(ListBox1.SelectedItem)
+        PicMerge.Height = 400
+        PicMerge.Image.Save("c:\final.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+        ' Windows paths ignore case, so this and the path loaded below name one file.
+        ConvrtBit("C:\HLOGO.BMP", CShort(ListBox1.SelectedItem), 400)
+        PicMerge.Image = New Bitmap("c:\hlogo.BMP")
+        AutosizeImage("c:\hlogo.BMP", PicMerge, PictureBoxSizeMode.AutoSize)
+
+
+    End Sub
+
+    Private Sub frmtxtimgMerg_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        ' KeyPreview lets F1 reach the form first; only controls named with a TXT prefix, in any
+        ' case, get a font choice.
+        If UCase(Me.ActiveControl.Name.Substring(0, 3)) = "TXT" And e.KeyCode = Keys.F1 Then
+
+            fntDlg.ShowDialog()
+            Me.ActiveControl.Font = fntDlg.Font
+
+        End If
+    End Sub
+
+    Private Sub ListBox1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
+        PicOrg.Width = CInt(ListBox1.SelectedItem)
+        PicOrg.Height = 390
+    End Sub
+
+End Class

@@ -1,0 +1,111 @@
+Imports System.Drawing
+Imports System.Windows.Forms
+Imports System.Drawing.Text
+Imports System.Drawing.Imaging
+Public Class frmtxtimgMerg1
+
+    Private Sub PicOrg_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicOrg.DoubleClick
+
+        With opnfile
+
+            .ShowDialog()
+
+        End With
+
+        ' Skip loading when no file name was chosen.
+        If Len(Trim(opnfile.FileName)) <> 0 Then
+
+            mdlImg.AutosizeImage(opnfile.FileName, PicOrg, PictureBoxSizeMode.AutoSize)
+
+        End If
+
+    End Sub
+    ''' <summary>
+    ''' Stacks the layers on a 400-pixel-tall canvas: text at 0 and 50, the picture at 100, text at
+    ''' 300 and 350. Each text strip is 50 high, leaving 200 for the picture.
+    ''' </summary>
+    Sub MergImages()
+
+        Dim igm1, igm2, igm3, igm4, Img5, Img As System.Drawing.Bitmap
+        Dim Image1, Image2, Image3, Image4 As Graphics
+
+        igm1 = New Bitmap("c:\f1.bmp")
+        igm2 = New Bitmap("c:\f2.bmp")
+        igm3 = New Bitmap("c:\h1.bmp")
+        igm4 = New Bitmap("c:\h2.bmp")
+
+        ' Must run before the next line, because it writes c:\newimage.bmp, which is read back
+        ' there.
+        Call mdlImg.ReSizeImage(PicOrg.Width, PicOrg.Height, PicOrg)
+
+        Img5 = New Bitmap("c:\NEWIMAGE.bmp")
+
+        ' The width comes from the list (384 or 576), so a selection is required.
+        Img = New Bitmap(CInt(ListBox1.SelectedItem), 400)
+        Image1 = Graphics.FromImage(Img)
+        Image1.FillRectangle(Brushes.White, New Rectangle(0, 0, ListBox1.SelectedItem, 400))
+        Image1.DrawImage(igm1, New Point(0, 0))
+        Image1.DrawImage(igm2, New Point(0, 50))
+        Image1.DrawImage(Img5, New Point(0, 100))
+        Image1.DrawImage(igm3, New Point(0, 300))
+        Image1.DrawImage(igm4, New Point(0, 350))
+        Image1.Dispose()
+        Image1 = Nothing
+        Img.Save("c:\merge.bmp")
+
+        PictureBox1.Image = Img
+
+        Img.Dispose()
+
+        igm1.Dispose()
+        igm2.Dispose()
+        igm3.Dispose()
+        igm4.Dispose()
+        Img5.Dispose()
+
+
+
+
+    End Sub
+
+    Private Sub btnMrege_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMrege.Click
+
+        ' The strips must be written before MergImages reads them. Windows paths ignore case, so
+        ' F1.BMP here is f1.bmp there.
+        Call mdlImg.Text2Image(TXTF1.Text, "c:\F1.BMP", ListBox1.SelectedItem, 50, TXTF1.Font)
+        Call mdlImg.Text2Image(txtF2.Text, "c:\F2.BMP", ListBox1.SelectedItem, 50, txtF2.Font)
+        Call mdlImg.Text2Image(txtH1.Text, "c:\h1.BMP", ListBox1.SelectedItem, 50, txtH1.Font)
+        Call mdlImg.Text2Image(txth2.Text, "c:\h2.BMP", ListBox1.SelectedItem, 50, txth2.Font)
+        Dim g As Graphics = PicMerge.CreateGraphics()
+        g.Clear(PicMerge.BackColor)
+        g.Dispose()
+
+        Call MergImages()
+        PicMerge.Width = ListBox1.SelectedItem
+        PicMerge.Height = 400
+        PicMerge.Image = New Bitmap("c:\MERGE.BMP")
+        ' ConvrtBit reads final.bmp, so it is saved before that call.
+        PicMerge.Image.Save("c:\final.bmp", ImageFormat.Bmp)
+        ' This also deletes the strip files, so another merge needs another click.
+        Call mdlImg.ConvrtBit("C:\HLOGO.BMP", ListBox1.SelectedItem, 400)
+
+        PicMerge.Image = New Bitmap("c:\hlogo.BMP")
+        Call mdlImg.AutosizeImage("c:\hlogo.BMP", PicMerge, PictureBoxSizeMode.AutoSize)
+
+    End Sub
+
+    
+
+
+    Private Sub frmtxtimgMerg_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        ' F1 opens the font dialog only for controls whose names start with TXT in any case. The
+        ' chosen font is used when that line is drawn.
+        If UCase(Me.ActiveControl.Name.Substring(0, 3)) = "TXT" And e.KeyCode = Keys.F1 Then
+
+            fntDlg.ShowDialog()
+
+            Me.ActiveControl.Font = fntDlg.Font
+
+        End If
+    End Sub
+End Class
