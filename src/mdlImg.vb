@@ -38,9 +38,9 @@ Module mdlImg
                     End If
 
                     ' Create the new bitmap and set the resolution
-                    ' We want the resized image to be the same resolution as the original
+                    ' We want the resized image to be the same resolution as the original, where it reports one
                     newImage = New Bitmap(CInt(oldImage.Width / ShrinkRatio), CInt(oldImage.Height / ShrinkRatio))
-                    newImage.SetResolution(oldImage.HorizontalResolution, oldImage.VerticalResolution)
+                    If oldImage.HorizontalResolution > 0 Then newImage.SetResolution(oldImage.HorizontalResolution, oldImage.VerticalResolution)
 
                     ' Initialize the Graphics instance from the new image and set the interpolation mode
                     ' We don't want the image to look pixelated.
@@ -52,7 +52,7 @@ Module mdlImg
                 Else
                     ' Use the original image
                     newImage = New Bitmap(oldImage.Width, oldImage.Height)
-                    newImage.SetResolution(oldImage.HorizontalResolution, oldImage.VerticalResolution)
+                    If oldImage.HorizontalResolution > 0 Then newImage.SetResolution(oldImage.HorizontalResolution, oldImage.VerticalResolution)
 
                     ' Initialize the Graphics instance from the new image and set the interpolation mode
                     g = Graphics.FromImage(newImage)
