@@ -22,7 +22,7 @@ Public Class frmtxtImage
     Sub MergImages()
         ReSizeImage(PicOrg.Width, PicOrg.Height, PicOrg)
 
-        Dim picnew As New Bitmap("c:\NEWIMAGE.bmp")
+        Dim picnew As New Bitmap("c:\newimage.bmp")
         Dim mergpic As New Bitmap(CInt(ListBox1.SelectedItem), 400)
         Dim objgrpic As Graphics = Graphics.FromImage(mergpic)
         objgrpic.FillRectangle(Brushes.White, New Rectangle(0, 0, CInt(ListBox1.SelectedItem), 400))
@@ -47,10 +47,10 @@ Public Class frmtxtImage
         PicMerge.Width = CInt(ListBox1.SelectedItem)
         PicMerge.Height = 400
         PicMerge.Image.Save("c:\final.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
-        ' Windows paths ignore case, so this and the path loaded below name one file.
-        ConvrtBit("C:\HLOGO.BMP", CShort(ListBox1.SelectedItem), 400)
-        PicMerge.Image = New Bitmap("c:\hlogo.BMP")
-        AutosizeImage("c:\hlogo.BMP", PicMerge, PictureBoxSizeMode.AutoSize)
+        ' This and the path loaded below name one file.
+        ConvrtBit("c:\hlogo.bmp", CShort(ListBox1.SelectedItem), 400)
+        PicMerge.Image = New Bitmap("c:\hlogo.bmp")
+        AutosizeImage("c:\hlogo.bmp", PicMerge, PictureBoxSizeMode.AutoSize)
 
 
     End Sub

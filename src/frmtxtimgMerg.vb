@@ -30,7 +30,7 @@ Public Class frmtxtimgMerg
 
         Call ReSizeImage(PicOrg.Width, PicOrg.Height, PicOrg)
 
-        Dim bmp4 As New Bitmap(CStr("c:\NEWIMAGE.bmp"))
+        Dim bmp4 As New Bitmap(CStr("c:\newimage.bmp"))
 
 
         ' The canvas is the selected width by 400 pixels: text rows at 0 and 50, the picture at
@@ -72,16 +72,16 @@ Public Class frmtxtimgMerg
         bmp4.Dispose()
     End Sub
     Private Sub btnMrege_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMrege.Click
-        Call Text2Image(TXTF1.Text, "c:\F1.BMP", CInt(ListBox1.SelectedItem), 50, TXTF1.Font)
-        Call Text2Image(txtF2.Text, "c:\F2.BMP", CInt(ListBox1.SelectedItem), 50, txtF2.Font)
+        Call Text2Image(TXTF1.Text, "c:\f1.bmp", CInt(ListBox1.SelectedItem), 50, TXTF1.Font)
+        Call Text2Image(txtF2.Text, "c:\f2.bmp", CInt(ListBox1.SelectedItem), 50, txtF2.Font)
 
 
         ' The middle text fills the space right of the picture, e.g. 576 - 300 = 276 pixels.
-        Call Text2Image(txtM1.Text, "c:\M1.BMP", CInt(ListBox1.SelectedItem - PicOrg.Width), 100, txtM1.Font)
-        Call Text2Image(txtM2.Text, "c:\M2.BMP", CInt(ListBox1.SelectedItem - PicOrg.Width), 100, txtM2.Font)
+        Call Text2Image(txtM1.Text, "c:\m1.bmp", CInt(ListBox1.SelectedItem - PicOrg.Width), 100, txtM1.Font)
+        Call Text2Image(txtM2.Text, "c:\m2.bmp", CInt(ListBox1.SelectedItem - PicOrg.Width), 100, txtM2.Font)
 
-        Call Text2Image(txtH1.Text, "c:\h1.BMP", CInt(ListBox1.SelectedItem), 50, txtH1.Font)
-        Call Text2Image(txth2.Text, "c:\h2.BMP", CInt(ListBox1.SelectedItem), 50, txth2.Font)
+        Call Text2Image(txtH1.Text, "c:\h1.bmp", CInt(ListBox1.SelectedItem), 50, txtH1.Font)
+        Call Text2Image(txth2.Text, "c:\h2.bmp", CInt(ListBox1.SelectedItem), 50, txth2.Font)
 
 
         Dim gc As Graphics = PicMerge.CreateGraphics()
@@ -90,14 +90,14 @@ Public Class frmtxtimgMerg
         gc.Dispose()
 
         Call MergImages()
-        ' Windows paths ignore case, so this is the file MergImages saved.
-        PicMerge.Image = New Bitmap("c:\MERGE.BMP")
+        ' This is the file MergImages saved.
+        PicMerge.Image = New Bitmap("c:\merge.bmp")
         PicMerge.Image.Save("c:\final.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
-        Call ConvrtBit("C:\HLOGO.BMP", CShort(ListBox1.SelectedItem), 400)
+        Call ConvrtBit("c:\hlogo.bmp", CShort(ListBox1.SelectedItem), 400)
 
-        PicMerge.Image = New Bitmap("c:\hlogo.BMP")
+        PicMerge.Image = New Bitmap("c:\hlogo.bmp")
 
-        Call AutosizeImage("c:\hlogo.BMP", PicMerge, PictureBoxSizeMode.AutoSize)
+        Call AutosizeImage("c:\hlogo.bmp", PicMerge, PictureBoxSizeMode.AutoSize)
 
     End Sub
 

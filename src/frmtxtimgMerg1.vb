@@ -38,7 +38,7 @@ Public Class frmtxtimgMerg1
         ' there.
         Call mdlImg.ReSizeImage(PicOrg.Width, PicOrg.Height, PicOrg)
 
-        Img5 = New Bitmap("c:\NEWIMAGE.bmp")
+        Img5 = New Bitmap("c:\newimage.bmp")
 
         ' The width comes from the list (384 or 576), so a selection is required.
         Img = New Bitmap(CInt(ListBox1.SelectedItem), 400)
@@ -70,12 +70,11 @@ Public Class frmtxtimgMerg1
 
     Private Sub btnMrege_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMrege.Click
 
-        ' The strips must be written before MergImages reads them. Windows paths ignore case, so
-        ' F1.BMP here is f1.bmp there.
-        Call mdlImg.Text2Image(TXTF1.Text, "c:\F1.BMP", ListBox1.SelectedItem, 50, TXTF1.Font)
-        Call mdlImg.Text2Image(txtF2.Text, "c:\F2.BMP", ListBox1.SelectedItem, 50, txtF2.Font)
-        Call mdlImg.Text2Image(txtH1.Text, "c:\h1.BMP", ListBox1.SelectedItem, 50, txtH1.Font)
-        Call mdlImg.Text2Image(txth2.Text, "c:\h2.BMP", ListBox1.SelectedItem, 50, txth2.Font)
+        ' The strips must be written before MergImages reads them.
+        Call mdlImg.Text2Image(TXTF1.Text, "c:\f1.bmp", ListBox1.SelectedItem, 50, TXTF1.Font)
+        Call mdlImg.Text2Image(txtF2.Text, "c:\f2.bmp", ListBox1.SelectedItem, 50, txtF2.Font)
+        Call mdlImg.Text2Image(txtH1.Text, "c:\h1.bmp", ListBox1.SelectedItem, 50, txtH1.Font)
+        Call mdlImg.Text2Image(txth2.Text, "c:\h2.bmp", ListBox1.SelectedItem, 50, txth2.Font)
         Dim g As Graphics = PicMerge.CreateGraphics()
         g.Clear(PicMerge.BackColor)
         g.Dispose()
@@ -83,14 +82,14 @@ Public Class frmtxtimgMerg1
         Call MergImages()
         PicMerge.Width = ListBox1.SelectedItem
         PicMerge.Height = 400
-        PicMerge.Image = New Bitmap("c:\MERGE.BMP")
+        PicMerge.Image = New Bitmap("c:\merge.bmp")
         ' ConvrtBit reads final.bmp, so it is saved before that call.
         PicMerge.Image.Save("c:\final.bmp", ImageFormat.Bmp)
         ' This also deletes the strip files, so another merge needs another click.
-        Call mdlImg.ConvrtBit("C:\HLOGO.BMP", ListBox1.SelectedItem, 400)
+        Call mdlImg.ConvrtBit("c:\hlogo.bmp", ListBox1.SelectedItem, 400)
 
-        PicMerge.Image = New Bitmap("c:\hlogo.BMP")
-        Call mdlImg.AutosizeImage("c:\hlogo.BMP", PicMerge, PictureBoxSizeMode.AutoSize)
+        PicMerge.Image = New Bitmap("c:\hlogo.bmp")
+        Call mdlImg.AutosizeImage("c:\hlogo.bmp", PicMerge, PictureBoxSizeMode.AutoSize)
 
     End Sub
 

@@ -109,7 +109,7 @@ Module mdlImg
                     Rectangle(0, 0, Bitmap1.Width, Bitmap1.Height), GraphicsUnit.Pixel)
         g.Dispose()
 
-        Bitmap2.Save("C:\newimage.bmp", ImageFormat.Bmp)
+        Bitmap2.Save("c:\newimage.bmp", ImageFormat.Bmp)
 
         Bitmap1.Dispose()
         Bitmap2.Dispose()
@@ -166,28 +166,28 @@ Module mdlImg
             objbmp.Save1("c:\final.bmp", ArgFName, ArgHeight, ArgWidht)
         End If
 
-        If File.Exists("C:\f1.bmp") Then
-            File.Delete("C:\F1.BMP")
+        If File.Exists("c:\f1.bmp") Then
+            File.Delete("c:\f1.bmp")
         End If
 
-        If File.Exists("C:\f2.bmp") Then
-            File.Delete("C:\F2.BMP")
+        If File.Exists("c:\f2.bmp") Then
+            File.Delete("c:\f2.bmp")
         End If
 
-        If File.Exists("C:\M1.bmp") Then
-            File.Delete("C:\M1.BMP")
+        If File.Exists("c:\m1.bmp") Then
+            File.Delete("c:\m1.bmp")
         End If
 
-        If File.Exists("C:\M2.bmp") Then
-            File.Delete("C:\M2.BMP")
+        If File.Exists("c:\m2.bmp") Then
+            File.Delete("c:\m2.bmp")
         End If
 
-        If File.Exists("C:\H1.bmp") Then
-            File.Delete("C:\H1.BMP")
+        If File.Exists("c:\h1.bmp") Then
+            File.Delete("c:\h1.bmp")
         End If
 
-        If File.Exists("C:\H2.bmp") Then
-            File.Delete("C:\H2.BMP")
+        If File.Exists("c:\h2.bmp") Then
+            File.Delete("c:\h2.bmp")
         End If
 
         MsgBox("Logo Save In " & ArgFName, MsgBoxStyle.Information)
