@@ -35,10 +35,11 @@ Public Class BmpConvTests
             Assert.True(conv.btn_save.Enabled)
             conv.SaveFileDialog.FileName = txt
             Dim done As String = Nothing
-            WithDialogs(Sub() conv.btn_save.PerformClick(), AddressOf ClickOk, Sub(box)
-                                                                                  done = MessageText(box)
-                                                                                  box.Close()
-                                                                              End Sub)
+            WithDialogs(Sub() conv.btn_save.PerformClick(), AddressOf ClickSave,
+                        Sub(box)
+                            done = MessageText(box)
+                            box.Close()
+                        End Sub)
             Assert.StartsWith("Write completed", done)
         End Using
 

@@ -41,9 +41,8 @@ Module Dialogs
         Return If(field Is Nothing, f.Text, CStr(field.GetValue(f)))
     End Function
 
-    ''' <summary>Answers a file dialog with OK, taking the file name set on it before.</summary>
-    Sub ClickOk(ByVal dialogForm As Form)
-        Dim ok = dialogForm.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open")
-        ok.PerformClick()
+    ''' <summary>Answers a save dialog with its Save button, taking the file name set on it before.</summary>
+    Sub ClickSave(ByVal dialogForm As Form)
+        dialogForm.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
     End Sub
 End Module

@@ -53,10 +53,11 @@ Public Class LogoToolTests
 
     ''' <summary>Each region holds black, and nothing outside them is black.</summary>
     Private Shared Sub AssertBlackOnlyIn(ByVal logo As Bitmap, ByVal ParamArray regions() As Rectangle)
-        For Each r In regions
-            Assert.True(Black(logo, r) > 0, "no black in " & r.ToString())
+        Dim counts = regions.Select(Function(r) Black(logo, r)).ToList()
+        For i = 0 To regions.Length - 1
+            Assert.True(counts(i) > 0, "no black in " & regions(i).ToString())
         Next
-        Assert.Equal(Black(logo, New Rectangle(Point.Empty, logo.Size)), regions.Sum(Function(r) Black(logo, r)))
+        Assert.Equal(Black(logo, New Rectangle(Point.Empty, logo.Size)), counts.Sum())
     End Sub
 
     ' The picture's black block, a pixel or two either side, once the picture is drawn at y 100.

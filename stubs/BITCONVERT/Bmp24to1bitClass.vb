@@ -1,5 +1,6 @@
 ' Stand-in for BITCONVERT.Bmp24to1bitClass, the outside converter library (a COM class) that
 ' mdlImg.ConvrtBit uses and that can't be had here. Only Save1, the member the program calls.
+Imports System.Drawing
 Imports System.IO
 
 Public Class Bmp24to1bitClass
