@@ -6,10 +6,7 @@ Public Class BmpConvTests
     Private Shared Function Open(ByVal conv As frmBmpConv, ByVal path As String) As List(Of String)
         Dim messages As New List(Of String)
         conv.OpenFileDialog.FileName = path
-        WithDialogs(Sub() conv.open_bmp_file(), Sub(box)
-                                                    messages.Add(MessageText(box))
-                                                    box.Close()
-                                                End Sub)
+        WithDialogs(Sub() conv.open_bmp_file(), Into(messages))
         Return messages
     End Function
 
@@ -34,13 +31,9 @@ Public Class BmpConvTests
             Assert.Empty(Open(conv, bmp))
             Assert.True(conv.btn_save.Enabled)
             conv.SaveFileDialog.FileName = txt
-            Dim done As String = Nothing
-            WithDialogs(Sub() conv.btn_save.PerformClick(), AddressOf ClickSave,
-                        Sub(box)
-                            done = MessageText(box)
-                            box.Close()
-                        End Sub)
-            Assert.StartsWith("Write completed", done)
+            Dim done As New List(Of String)
+            WithDialogs(Sub() conv.btn_save.PerformClick(), AddressOf ClickSave, Into(done))
+            Assert.StartsWith("Write completed", Assert.Single(done))
         End Using
 
         Dim z = Function(n As Integer) New String("0"c, n)

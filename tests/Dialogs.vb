@@ -35,6 +35,14 @@ Module Dialogs
         Assert.Empty(extra)
     End Sub
 
+    ''' <summary>An answer that adds the message box's text to messages and closes it.</summary>
+    Function Into(ByVal messages As List(Of String)) As Action(Of Form)
+        Return Sub(box)
+                   messages.Add(MessageText(box))
+                   box.Close()
+               End Sub
+    End Function
+
     ''' <summary>The message of a message box's form under Mono, else the form's caption.</summary>
     Function MessageText(ByVal f As Form) As String
         Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)

@@ -25,12 +25,9 @@ Public Class LogoToolTests
             t.Text = "MMMM"
         Next
 
-        Dim message As String = Nothing
-        WithDialogs(Sub() btnMrege.PerformClick(), Sub(box)
-                                                       message = MessageText(box)
-                                                       box.Close()
-                                                   End Sub)
-        Assert.Equal("Logo Save In c:\hlogo.bmp", message)
+        Dim messages As New List(Of String)
+        WithDialogs(Sub() btnMrege.PerformClick(), Into(messages))
+        Assert.Equal("Logo Save In c:\hlogo.bmp", Assert.Single(messages))
         Assert.NotNull(picMerge.Image)
         For Each strip In {"c:\f1.bmp", "c:\f2.bmp", "c:\m1.bmp", "c:\m2.bmp", "c:\h1.bmp", "c:\h2.bmp"}
             Assert.False(File.Exists(strip), strip)
