@@ -49,7 +49,15 @@ Public Class frmBmpConv
 
     Sub open_bmp_file()
 
-        picbox_bmp.Image = System.Drawing.Image.FromFile(OpenFileDialog.FileName)
+        ' Save stays off until this file has passed every header check.
+        btn_save.Enabled = False
+        If picbox_bmp.Image IsNot Nothing Then picbox_bmp.Image.Dispose()
+        ' A file that no image decoder reads is shown as nothing and left to the checks below.
+        Try
+            picbox_bmp.Image = System.Drawing.Image.FromFile(OpenFileDialog.FileName)
+        Catch ex As Exception
+            picbox_bmp.Image = Nothing
+        End Try
         Dim fileLength As String
 
         fileLength = FileLen(OpenFileDialog.FileName)
@@ -105,6 +113,8 @@ Public Class frmBmpConv
 
             ' Seek positions are 1-based, so the 0-based pixel offset needs + 1.
             Seek(BMP_FILENB, bmp_file_header.startaddr + 1)
+            ' An image size of 0, which BI_RGB permits, means the pixels run to the end of the file.
+            If bmp_file_header.image_size = 0 Then bmp_file_header.image_size = FileLen(OpenFileDialog.FileName) - bmp_file_header.startaddr
             ReDim image_array(bmp_file_header.image_size - 1)
             FileGet(BMP_FILENB, image_array)
             FileClose(BMP_FILENB)
@@ -192,9 +202,7 @@ Public Class frmBmpConv
                 ' the data lines.
                 Print(LCD_FILENB, "$F01" + Space(284) + "@" + Chr(13) + Chr(10))
 
-                ' When the text length is an exact multiple of 288, the last pass takes an empty
-                ' slice and writes a full line of zeros.
-                For i = 0 To Len(img_string) Step 288
+                For i = 0 To Len(img_string) - 1 Step 288
                     SheetData = Mid(img_string, i + 1, 288)
                     ' A short final line is filled with "0" characters up to the full line width.
                     If Len(SheetData) < 288 Then
@@ -214,7 +222,7 @@ Public Class frmBmpConv
 
                 ' Lines here are 192 characters, which holds two rows only for a width of 384
                 ' pixels.
-                For i = 0 To Len(img_string) Step 192
+                For i = 0 To Len(img_string) - 1 Step 192
                     SheetData = Mid(img_string, i + 1, 192)
                     If Len(SheetData) < 192 Then
                         SheetData = SheetData + Replace(Space(192 - Len(SheetData)), " ", "0")

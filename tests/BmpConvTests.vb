@@ -24,37 +24,50 @@ Public Class BmpConvTests
             pic.Save(src, Imaging.ImageFormat.Bmp)
         End Using
         Call New BITCONVERT.Bmp24to1bitClass().Save1(src, bmp, 3, 576)
-        File.Delete(txt)
 
-        Using conv As New frmBmpConv()
-            conv.Show()
-            Assert.Empty(Open(conv, bmp))
-            Assert.True(conv.btn_save.Enabled)
-            conv.SaveFileDialog.FileName = txt
-            Dim done As New List(Of String)
-            WithDialogs(Sub() conv.btn_save.PerformClick(), AddressOf ClickSave, Into(done))
-            Assert.StartsWith("Write completed", Assert.Single(done))
-        End Using
+        ' Once as written, once with the image-size field 0, which BI_RGB permits.
+        For Each imageSize In {File.ReadAllBytes(bmp).Skip(34).Take(4).ToArray(), New Byte(3) {}}
+            Dim data = File.ReadAllBytes(bmp)
+            imageSize.CopyTo(data, 34)
+            File.WriteAllBytes(bmp, data)
+            File.Delete(txt)
 
-        Dim z = Function(n As Integer) New String("0"c, n)
-        Assert.Equal("$F01" & Space(284) & "@" & vbCrLf &
-                     "FF" & z(142) & z(142) & "01@" & vbCrLf &
-                     "0080" & z(140) & z(144) & "@" & vbCrLf & Chr(4), File.ReadAllText(txt))
+            Using conv As New frmBmpConv()
+                conv.Show()
+                Assert.Empty(Open(conv, bmp))
+                Assert.True(conv.btn_save.Enabled)
+                conv.SaveFileDialog.FileName = txt
+                Dim done As New List(Of String)
+                WithDialogs(Sub() conv.btn_save.PerformClick(), AddressOf ClickSave, Into(done))
+                Assert.StartsWith("Write completed", Assert.Single(done))
+            End Using
+
+            Dim z = Function(n As Integer) New String("0"c, n)
+            Assert.Equal("$F01" & Space(284) & "@" & vbCrLf &
+                         "FF" & z(142) & z(142) & "01@" & vbCrLf &
+                         "0080" & z(140) & z(144) & "@" & vbCrLf & Chr(4), File.ReadAllText(txt))
+        Next
     End Sub
 
     <Fact>
-    Public Sub HeaderChecksEachRefuseWithTheirOwnMessageAndLeaveSaveDisabled()
+    Public Sub HeaderChecksEachRefuseWithTheirOwnMessageAndDisableSave()
         Dim png = Path.GetFullPath("bmpconv.png"), rgb = Path.GetFullPath("bmpconv_24.bmp"), gif = Path.GetFullPath("bmpconv.gif")
+        Dim txt = Path.GetFullPath("bmpconv_notes.bmp"), good = Path.GetFullPath("bmpconv_good.bmp")
         Using pic As New Bitmap(8, 8)
             pic.Save(png, Imaging.ImageFormat.Png)
             pic.Save(rgb, Imaging.ImageFormat.Bmp)
         End Using
-        ' The smallest GIF, 1 x 1 in 43 bytes.
+        Call New BITCONVERT.Bmp24to1bitClass().Save1(rgb, good, 8, 8)
+        ' The smallest GIF, 1 x 1 in 43 bytes, and a text file that no image decoder reads.
         File.WriteAllBytes(gif, Convert.FromBase64String("R0lGODlhAQABAIAAAP///wAAACH5BAEAAAAALAAAAAABAAEAAAICRAEAOw=="))
+        File.WriteAllText(txt, "Not a picture: a line of text that is longer than a BMP header.")
 
-        For Each c In {({gif, "Invalid BMP file size !"}), ({png, "(missing BM identifier)"}), ({rgb, "(number of bits per pixel must be 1)"})}
+        For Each c In {({gif, "Invalid BMP file size !"}), ({png, "(missing BM identifier)"}), ({txt, "(missing BM identifier)"}),
+                       ({rgb, "(number of bits per pixel must be 1)"})}
             Using conv As New frmBmpConv()
                 conv.Show()
+                ' A file that passed first must not leave Save enabled.
+                Assert.Empty(Open(conv, good))
                 Dim messages = Open(conv, c(0))
                 Assert.Single(messages)
                 Assert.EndsWith(c(1), messages(0))
