@@ -38,12 +38,15 @@ Public Class frmtxtImage
 
     Private Sub btnMrege_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMrege.Click
         Dim retVal As Integer = 1
+        If ListBox1.SelectedItem Is Nothing Or PicOrg.Image Is Nothing Then
+            MsgBox("Choose the image size and load a picture first !", MsgBoxStyle.OkOnly, "Generate Image")
+            Exit Sub
+        End If
         Dim objg As Graphics
         objg = PicMerge.CreateGraphics
         objg.Clear(PicMerge.BackColor)
         objg.Dispose()
         PicMerge.Image = PicOrg.Image
-        ' With no width selected SelectedItem is Nothing, which CInt and CShort turn into 0.
         PicMerge.Width = CInt(ListBox1.SelectedItem)
         PicMerge.Height = 400
         PicMerge.Image.Save("c:\final.bmp", System.Drawing.Imaging.ImageFormat.Bmp)

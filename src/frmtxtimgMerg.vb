@@ -72,6 +72,10 @@ Public Class frmtxtimgMerg
         bmp4.Dispose()
     End Sub
     Private Sub btnMrege_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMrege.Click
+        If ListBox1.SelectedItem Is Nothing Or PicOrg.Image Is Nothing Then
+            MsgBox("Choose the image size and load a picture first !", MsgBoxStyle.OkOnly, "Generate Image")
+            Exit Sub
+        End If
         Call Text2Image(TXTF1.Text, "c:\f1.bmp", CInt(ListBox1.SelectedItem), 50, TXTF1.Font)
         Call Text2Image(txtF2.Text, "c:\f2.bmp", CInt(ListBox1.SelectedItem), 50, txtF2.Font)
 

@@ -69,6 +69,10 @@ Public Class frmtxtimgMerg1
     End Sub
 
     Private Sub btnMrege_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMrege.Click
+        If ListBox1.SelectedItem Is Nothing Or PicOrg.Image Is Nothing Then
+            MsgBox("Choose the image size and load a picture first !", MsgBoxStyle.OkOnly, "Generate Image")
+            Exit Sub
+        End If
 
         ' The strips must be written before MergImages reads them.
         Call mdlImg.Text2Image(TXTF1.Text, "c:\f1.bmp", ListBox1.SelectedItem, 50, TXTF1.Font)

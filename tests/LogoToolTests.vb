@@ -92,6 +92,27 @@ Public Class LogoToolTests
         End Using
     End Sub
 
+    ''' <summary>Clicks Generate Image with a picture and no size, then with a size and no picture.</summary>
+    Private Shared Sub AssertRefusedWithoutSizeOrPicture(ByVal tool As Form, ByVal list As ListBox, ByVal picOrg As PictureBox, ByVal btnMrege As Button)
+        Dim messages As New List(Of String)
+        tool.Show()
+        picOrg.Image = New Bitmap(10, 10)
+        WithDialogs(Sub() btnMrege.PerformClick(), Into(messages))
+        list.SelectedItem = "384"
+        picOrg.Image = Nothing
+        WithDialogs(Sub() btnMrege.PerformClick(), Into(messages))
+        Assert.Equal(Enumerable.Repeat("Choose the image size and load a picture first !", 2), messages)
+        tool.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub GenerateWithoutASizeOrAPictureSaysSoInEachTool()
+        Dim m6 As New frmtxtimgMerg(), m4 As New frmtxtimgMerg1(), gi As New frmtxtImage()
+        AssertRefusedWithoutSizeOrPicture(m6, m6.ListBox1, m6.PicOrg, m6.btnMrege)
+        AssertRefusedWithoutSizeOrPicture(m4, m4.ListBox1, m4.PicOrg, m4.btnMrege)
+        AssertRefusedWithoutSizeOrPicture(gi, gi.ListBox1, gi.PicOrg, gi.btnMrege)
+    End Sub
+
     <Fact>
     Public Sub AutosizeImageShrinksToFitKeepingShapeShowsSmallerAsIsAndEmptiesForMissingFile()
         Using box As New PictureBox With {.Size = New Size(400, 300)}
