@@ -99,6 +99,8 @@ Public Class frmtxtimgMerg
         PicMerge.Image.Save("c:\final.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
         Call ConvrtBit("c:\hlogo.bmp", CShort(ListBox1.SelectedItem), 400)
 
+        ' Releases c:\merge.bmp for the next click.
+        PicMerge.Image.Dispose()
         PicMerge.Image = New Bitmap("c:\hlogo.bmp")
 
         Call AutosizeImage("c:\hlogo.bmp", PicMerge, PictureBoxSizeMode.AutoSize)

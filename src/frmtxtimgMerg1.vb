@@ -92,6 +92,8 @@ Public Class frmtxtimgMerg1
         ' This also deletes the strip files, so another merge needs another click.
         Call mdlImg.ConvrtBit("c:\hlogo.bmp", ListBox1.SelectedItem, 400)
 
+        ' Releases c:\merge.bmp for the next click.
+        PicMerge.Image.Dispose()
         PicMerge.Image = New Bitmap("c:\hlogo.bmp")
         Call mdlImg.AutosizeImage("c:\hlogo.bmp", PicMerge, PictureBoxSizeMode.AutoSize)
 

@@ -9,7 +9,8 @@ Module mdlImg
     ''' </summary>
     Sub AutosizeImage(ByVal ImagePath As String, ByVal picBox As PictureBox, Optional ByVal pSizeMode As PictureBoxSizeMode = PictureBoxSizeMode.CenterImage)
         Try
-            ' Clear the image first
+            ' Clear the image first, releasing the file a caller loaded it from
+            If picBox.Image IsNot Nothing Then picBox.Image.Dispose()
             picBox.Image = Nothing
             picBox.SizeMode = pSizeMode
 
@@ -87,6 +88,9 @@ Module mdlImg
         g.FillRectangle(objSolidBrush2, 0, 0, ArgWidht, ArgHeight)
         g.DrawString(ArgText, objFont, objSolidBrush, point1)
         m_objBitmap.Save(ArgFileName, ImageFormat.Bmp)
+        g.Dispose()
+        objSolidBrush.Dispose()
+        objSolidBrush2.Dispose()
         m_objBitmap.Dispose()
         m_objBitmap = Nothing
     End Sub
