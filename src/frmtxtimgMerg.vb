@@ -111,9 +111,10 @@ Public Class frmtxtimgMerg
 
         ' UCase lets TXTF1 and txtM1 match alike. KeyPreview sends F1 here first.
         If UCase(Me.ActiveControl.Name.Substring(0, 3)) = "TXT" And e.KeyCode = Keys.F1 Then
-            fntDlg.ShowDialog()
+            If fntDlg.ShowDialog() = DialogResult.OK Then
 
-            Me.ActiveControl.Font = fntDlg.Font
+                Me.ActiveControl.Font = fntDlg.Font
+            End If
 
         End If
 

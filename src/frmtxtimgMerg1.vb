@@ -107,9 +107,10 @@ Public Class frmtxtimgMerg1
         ' chosen font is used when that line is drawn.
         If UCase(Me.ActiveControl.Name.Substring(0, 3)) = "TXT" And e.KeyCode = Keys.F1 Then
 
-            fntDlg.ShowDialog()
+            If fntDlg.ShowDialog() = DialogResult.OK Then
 
-            Me.ActiveControl.Font = fntDlg.Font
+                Me.ActiveControl.Font = fntDlg.Font
+            End If
 
         End If
     End Sub
