@@ -26,7 +26,7 @@ Public Class frmtxtImage
         Dim mergpic As New Bitmap(CInt(ListBox1.SelectedItem), 400)
         Dim objgrpic As Graphics = Graphics.FromImage(mergpic)
         objgrpic.FillRectangle(Brushes.White, New Rectangle(0, 0, CInt(ListBox1.SelectedItem), 400))
-        objgrpic.DrawImage(picnew, New Point(0, 400))
+        objgrpic.DrawImage(picnew, New Point(0, 0))
         objgrpic.Dispose()
         objgrpic = Nothing
         mergpic.Save("c:\merge.bmp")
