@@ -25,11 +25,13 @@ Public Class BmpConvTests
         End Using
         Call New BITCONVERT.Bmp24to1bitClass().Save1(src, bmp, 3, 576)
 
-        ' Once as written, once with the image-size field 0, which BI_RGB permits.
-        For Each imageSize In {File.ReadAllBytes(bmp).Skip(34).Take(4).ToArray(), New Byte(3) {}}
-            Dim data = File.ReadAllBytes(bmp)
-            imageSize.CopyTo(data, 34)
-            File.WriteAllBytes(bmp, data)
+        ' Once as written, then with the image-size field 0, which BI_RGB permits.
+        For Each zeroSize In {False, True}
+            If zeroSize Then
+                Dim data = File.ReadAllBytes(bmp)
+                Array.Clear(data, 34, 4)
+                File.WriteAllBytes(bmp, data)
+            End If
             File.Delete(txt)
 
             Using conv As New frmBmpConv()
