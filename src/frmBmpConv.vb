@@ -58,9 +58,6 @@ Public Class frmBmpConv
         Catch ex As Exception
             picbox_bmp.Image = Nothing
         End Try
-        Dim fileLength As String
-
-        fileLength = FileLen(OpenFileDialog.FileName)
 
         ' Shorter files are rejected before FileGet tries to read the 54-byte header.
         If FileLen(OpenFileDialog.FileName) < SIZEOF_BMP_HEADER Then
@@ -299,7 +296,6 @@ Public Class frmBmpConv
     ''' </summary>
     Function BitReverse(ByVal BitCount As Long, ByVal DataBits As Long) As Long
         Dim iCounter As Long
-        Dim RevBit As Long
         Dim OrgBit As Long
         Dim Temp As Long
 

@@ -37,7 +37,6 @@ Public Class frmtxtImage
 
 
     Private Sub btnMrege_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMrege.Click
-        Dim retVal As Integer = 1
         If ListBox1.SelectedItem Is Nothing Or PicOrg.Image Is Nothing Then
             MsgBox("Choose the image size and load a picture first !", MsgBoxStyle.OkOnly, "Generate Image")
             Exit Sub

@@ -27,7 +27,7 @@ Public Class frmtxtimgMerg1
     Sub MergImages()
 
         Dim igm1, igm2, igm3, igm4, Img5, Img As System.Drawing.Bitmap
-        Dim Image1, Image2, Image3, Image4 As Graphics
+        Dim Image1 As Graphics
 
         igm1 = New Bitmap("c:\f1.bmp")
         igm2 = New Bitmap("c:\f2.bmp")
