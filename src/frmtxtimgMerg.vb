@@ -19,8 +19,8 @@ Public Class frmtxtimgMerg
     Sub MergImages()
 
 
-        Dim f11 As New Bitmap(CStr("c:\f1.bmp"))
-        Dim f12 As New Bitmap(CStr("c:\f2.bmp"))
+        Dim f1 As New Bitmap(CStr("c:\f1.bmp"))
+        Dim f2 As New Bitmap(CStr("c:\f2.bmp"))
         Dim m1 As New Bitmap(CStr("c:\m1.bmp"))
         Dim m2 As New Bitmap(CStr("c:\m2.bmp"))
 
@@ -30,7 +30,7 @@ Public Class frmtxtimgMerg
 
         Call ReSizeImage(PicOrg.Width, PicOrg.Height, PicOrg)
 
-        Dim bmp4 As New Bitmap(CStr("c:\newimage.bmp"))
+        Dim picnew As New Bitmap(CStr("c:\newimage.bmp"))
 
 
         ' The canvas is the selected width by 400 pixels: text rows at 0 and 50, the picture at
@@ -42,11 +42,11 @@ Public Class frmtxtimgMerg
 
         Gr.FillRectangle(Brushes.White, New Rectangle(0, 0, CInt(ListBox1.SelectedItem), 400))
 
-        Gr.DrawImage(f11, New Point(0, 0))
+        Gr.DrawImage(f1, New Point(0, 0))
 
-        Gr.DrawImage(f12, New Point(0, 50))
+        Gr.DrawImage(f2, New Point(0, 50))
 
-        Gr.DrawImage(bmp4, New Point(0, 100))
+        Gr.DrawImage(picnew, New Point(0, 100))
 
         Gr.DrawImage(m1, New Point(PicOrg.Width, 100))
         Gr.DrawImage(m2, New Point(PicOrg.Width, 150))
@@ -63,13 +63,13 @@ Public Class frmtxtimgMerg
 
         ' A bitmap loaded from a file locks that file until it is disposed, so the next click can
         ' overwrite it.
-        f11.Dispose()
-        f12.Dispose()
+        f1.Dispose()
+        f2.Dispose()
         m1.Dispose()
         m2.Dispose()
         h1.Dispose()
         h2.Dispose()
-        bmp4.Dispose()
+        picnew.Dispose()
     End Sub
     Private Sub btnMrege_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMrege.Click
         If ListBox1.SelectedItem Is Nothing Or PicOrg.Image Is Nothing Then

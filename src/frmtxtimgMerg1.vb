@@ -26,42 +26,42 @@ Public Class frmtxtimgMerg1
     ''' </summary>
     Sub MergImages()
 
-        Dim igm1, igm2, igm3, igm4, Img5, Img As System.Drawing.Bitmap
-        Dim Image1 As Graphics
+        Dim f1, f2, h1, h2, picnew, Img As System.Drawing.Bitmap
+        Dim Gr As Graphics
 
-        igm1 = New Bitmap("c:\f1.bmp")
-        igm2 = New Bitmap("c:\f2.bmp")
-        igm3 = New Bitmap("c:\h1.bmp")
-        igm4 = New Bitmap("c:\h2.bmp")
+        f1 = New Bitmap("c:\f1.bmp")
+        f2 = New Bitmap("c:\f2.bmp")
+        h1 = New Bitmap("c:\h1.bmp")
+        h2 = New Bitmap("c:\h2.bmp")
 
         ' Must run before the next line, because it writes c:\newimage.bmp, which is read back
         ' there.
         Call mdlImg.ReSizeImage(PicOrg.Width, PicOrg.Height, PicOrg)
 
-        Img5 = New Bitmap("c:\newimage.bmp")
+        picnew = New Bitmap("c:\newimage.bmp")
 
         ' The width comes from the list (384 or 576), so a selection is required.
         Img = New Bitmap(CInt(ListBox1.SelectedItem), 400)
-        Image1 = Graphics.FromImage(Img)
-        Image1.FillRectangle(Brushes.White, New Rectangle(0, 0, ListBox1.SelectedItem, 400))
-        Image1.DrawImage(igm1, New Point(0, 0))
-        Image1.DrawImage(igm2, New Point(0, 50))
-        Image1.DrawImage(Img5, New Point(0, 100))
-        Image1.DrawImage(igm3, New Point(0, 300))
-        Image1.DrawImage(igm4, New Point(0, 350))
-        Image1.Dispose()
-        Image1 = Nothing
+        Gr = Graphics.FromImage(Img)
+        Gr.FillRectangle(Brushes.White, New Rectangle(0, 0, ListBox1.SelectedItem, 400))
+        Gr.DrawImage(f1, New Point(0, 0))
+        Gr.DrawImage(f2, New Point(0, 50))
+        Gr.DrawImage(picnew, New Point(0, 100))
+        Gr.DrawImage(h1, New Point(0, 300))
+        Gr.DrawImage(h2, New Point(0, 350))
+        Gr.Dispose()
+        Gr = Nothing
         Img.Save("c:\merge.bmp")
 
         PictureBox1.Image = Img
 
         Img.Dispose()
 
-        igm1.Dispose()
-        igm2.Dispose()
-        igm3.Dispose()
-        igm4.Dispose()
-        Img5.Dispose()
+        f1.Dispose()
+        f2.Dispose()
+        h1.Dispose()
+        h2.Dispose()
+        picnew.Dispose()
 
 
 
