@@ -79,20 +79,20 @@ Module mdlImg
     ''' left, and saves it as BMP, replacing any existing file. Text past the edges is clipped.
     ''' </summary>
     Public Sub Text2Image(ByVal ArgText As String, ByVal ArgFileName As String, ByVal ArgWidht As Integer, ByVal ArgHeight As Integer, ByVal objFont As Font)
-        Dim m_objBitmap As New Bitmap(ArgWidht, ArgHeight)
-        Dim g As Graphics = Graphics.FromImage(m_objBitmap)
+        Dim objBitmap As New Bitmap(ArgWidht, ArgHeight)
+        Dim g As Graphics = Graphics.FromImage(objBitmap)
         Dim point1 As New PointF(5.0F, 5.0F)
         Dim objSolidBrush As New SolidBrush(Color.Black)
         Dim objSolidBrush2 As New SolidBrush(Color.White)
         ' A new Bitmap starts transparent, and filling it gives the white background.
         g.FillRectangle(objSolidBrush2, 0, 0, ArgWidht, ArgHeight)
         g.DrawString(ArgText, objFont, objSolidBrush, point1)
-        m_objBitmap.Save(ArgFileName, ImageFormat.Bmp)
+        objBitmap.Save(ArgFileName, ImageFormat.Bmp)
         g.Dispose()
         objSolidBrush.Dispose()
         objSolidBrush2.Dispose()
-        m_objBitmap.Dispose()
-        m_objBitmap = Nothing
+        objBitmap.Dispose()
+        objBitmap = Nothing
     End Sub
 
     ''' <summary>
@@ -101,22 +101,22 @@ Module mdlImg
     ''' </summary>
     Public Sub ReSizeImage(ByVal ArgWidht As Integer, ByVal ArgHeight As Integer, ByVal ArgPictBox As PictureBox)
 
-        Dim Bitmap1 As Bitmap
-        Dim Bitmap2 As Bitmap
-        Bitmap1 = New Bitmap(ArgPictBox.Image)
-        Bitmap2 = New Bitmap(ArgWidht, ArgHeight)
+        Dim oldImage As Bitmap
+        Dim newImage As Bitmap
+        oldImage = New Bitmap(ArgPictBox.Image)
+        newImage = New Bitmap(ArgWidht, ArgHeight)
 
         Dim g As Graphics
-        g = Graphics.FromImage(Bitmap2)
+        g = Graphics.FromImage(newImage)
 
-        g.DrawImage(Bitmap1, New Rectangle(0, 0, ArgWidht, ArgHeight), New _
-                    Rectangle(0, 0, Bitmap1.Width, Bitmap1.Height), GraphicsUnit.Pixel)
+        g.DrawImage(oldImage, New Rectangle(0, 0, ArgWidht, ArgHeight), New _
+                    Rectangle(0, 0, oldImage.Width, oldImage.Height), GraphicsUnit.Pixel)
         g.Dispose()
 
-        Bitmap2.Save("c:\newimage.bmp", ImageFormat.Bmp)
+        newImage.Save("c:\newimage.bmp", ImageFormat.Bmp)
 
-        Bitmap1.Dispose()
-        Bitmap2.Dispose()
+        oldImage.Dispose()
+        newImage.Dispose()
     End Sub
 
     Public Enum BWMode
