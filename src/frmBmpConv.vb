@@ -101,7 +101,7 @@ Public Class frmBmpConv
         If SaveFileDialog.ShowDialog() = DialogResult.OK Then
 
             Dim image_array As Byte()
-            Dim i, h_size_bytes_2, h_size_bytes_4 As Integer
+            Dim i, row_stride, h_size_bytes As Integer
             Dim img_data, source As Integer
             Dim tmp As Byte
             Dim img_string As String = Nothing
@@ -116,15 +116,15 @@ Public Class frmBmpConv
             FileGet(BMP_FILENB, image_array)
             FileClose(BMP_FILENB)
 
-            ' h_size_bytes_4 holds the bytes that carry pixels, and h_size_bytes_2 is that count
-            ' rounded up to the 4-byte row stride, e.g. width 100 gives 13 and 16.
-            h_size_bytes_2 = bmp_file_header.h_size \ 8
+            ' h_size_bytes holds the bytes that carry pixels, and row_stride is that count
+            ' rounded up to a multiple of 4, e.g. width 100 gives 13 and 16.
+            row_stride = bmp_file_header.h_size \ 8
             If (bmp_file_header.h_size Mod 8 <> 0) Then
-                h_size_bytes_2 += 1
+                row_stride += 1
             End If
-            h_size_bytes_4 = h_size_bytes_2
-            If (h_size_bytes_2 Mod 4) <> 0 Then
-                h_size_bytes_2 = h_size_bytes_2 + 4 - (h_size_bytes_2 Mod 4)
+            h_size_bytes = row_stride
+            If (row_stride Mod 4) <> 0 Then
+                row_stride = row_stride + 4 - (row_stride Mod 4)
             End If
 
             Dim tmp_str As String
@@ -136,9 +136,9 @@ Public Class frmBmpConv
             For i = 0 To bmp_file_header.v_size - 1
 
                 ' BMP rows are stored bottom-up, so output row i is read from stored row v_size -
-                ' 1 - i, and the padding bytes past h_size_bytes_4 are skipped.
-                source = (bmp_file_header.v_size - i - 1) * h_size_bytes_2
-                For img_data = 0 To h_size_bytes_4 - 1
+                ' 1 - i, and the padding bytes past h_size_bytes are skipped.
+                source = (bmp_file_header.v_size - i - 1) * row_stride
+                For img_data = 0 To h_size_bytes - 1
                     tmp = image_array(source)
 
 
@@ -240,7 +240,7 @@ Public Class frmBmpConv
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmBmpConv_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         picbox_bmp.AllowDrop = True
         btn_save.AllowDrop = True
         Try

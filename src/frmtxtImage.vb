@@ -57,7 +57,7 @@ Public Class frmtxtImage
 
     End Sub
 
-    Private Sub frmtxtimgMerg_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmtxtImage_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview lets F1 reach the form first; only controls named with a TXT prefix, in any
         ' case, get a font choice.
         If UCase(Me.ActiveControl.Name.Substring(0, 3)) = "TXT" And e.KeyCode = Keys.F1 Then

@@ -102,7 +102,7 @@ Public Class frmtxtimgMerg1
     
 
 
-    Private Sub frmtxtimgMerg_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmtxtimgMerg1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' F1 opens the font dialog only for controls whose names start with TXT in any case. The
         ' chosen font is used when that line is drawn.
         If UCase(Me.ActiveControl.Name.Substring(0, 3)) = "TXT" And e.KeyCode = Keys.F1 Then
