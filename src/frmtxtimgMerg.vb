@@ -19,18 +19,18 @@ Public Class frmtxtimgMerg
     Sub MergImages()
 
 
-        Dim f1 As New Bitmap(CStr("c:\f1.bmp"))
-        Dim f2 As New Bitmap(CStr("c:\f2.bmp"))
-        Dim m1 As New Bitmap(CStr("c:\m1.bmp"))
-        Dim m2 As New Bitmap(CStr("c:\m2.bmp"))
+        Dim f1 As New Bitmap("c:\f1.bmp")
+        Dim f2 As New Bitmap("c:\f2.bmp")
+        Dim m1 As New Bitmap("c:\m1.bmp")
+        Dim m2 As New Bitmap("c:\m2.bmp")
 
-        Dim h1 As New Bitmap(CStr("c:\h1.bmp"))
-        Dim h2 As New Bitmap(CStr("c:\h2.bmp"))
+        Dim h1 As New Bitmap("c:\h1.bmp")
+        Dim h2 As New Bitmap("c:\h2.bmp")
 
 
         Call ReSizeImage(PicOrg.Width, PicOrg.Height, PicOrg)
 
-        Dim picnew As New Bitmap(CStr("c:\newimage.bmp"))
+        Dim picnew As New Bitmap("c:\newimage.bmp")
 
 
         ' The canvas is the selected width by 400 pixels: text rows at 0 and 50, the picture at

@@ -144,7 +144,7 @@ Module mdlImg
                 Else
                     ' The cut-off is 0.5 at tolerance 0. At 1 any pixel brighter than 0 turns
                     ' white, and at -1 none does.
-                    If CSng(c.GetBrightness()) > 0.5 - tolerance / 2 Then
+                    If c.GetBrightness() > 0.5 - tolerance / 2 Then
                         image.SetPixel(i, j, Color.White)
                     Else
                         image.SetPixel(i, j, Color.Black)
