@@ -72,24 +72,24 @@ Public Class frmBmpConv
         FileClose(BMP_FILENB)
 
         If bmp_file_header.id_0 <> Asc("B") Or bmp_file_header.id_1 <> Asc("M") Then
-            MsgBox("Invalid BMP file !" + Chr(13) + Chr(10) + "(missing BM identifier)", MsgBoxStyle.OkOnly, "BMP file check")
+            MsgBox("Invalid BMP file !" + vbCrLf + "(missing BM identifier)", MsgBoxStyle.OkOnly, "BMP file check")
             Exit Sub
 
         End If
         If bmp_file_header.dib_hdr_size <> DIB_HEADER_SIZE Then
-            MsgBox("Invalid BMP file !" + Chr(13) + Chr(10) + "(invalid DIB header size)", MsgBoxStyle.OkOnly, "BMP file check")
+            MsgBox("Invalid BMP file !" + vbCrLf + "(invalid DIB header size)", MsgBoxStyle.OkOnly, "BMP file check")
             Exit Sub
         End If
         If bmp_file_header.compression_mode <> BI_RGB_COMPRESSION Then
-            MsgBox("Invalid BMP file !" + Chr(13) + Chr(10) + "(supporting BI_RGB compression mode only)", MsgBoxStyle.OkOnly, "BMP file check")
+            MsgBox("Invalid BMP file !" + vbCrLf + "(supporting BI_RGB compression mode only)", MsgBoxStyle.OkOnly, "BMP file check")
             Exit Sub
         End If
         If bmp_file_header.nb_color_panes <> 1 Then
-            MsgBox("Invalid BMP file !" + Chr(13) + Chr(10) + "(number of color panes must be 1)", MsgBoxStyle.OkOnly, "BMP file check")
+            MsgBox("Invalid BMP file !" + vbCrLf + "(number of color panes must be 1)", MsgBoxStyle.OkOnly, "BMP file check")
             Exit Sub
         End If
         If bmp_file_header.nb_bits_per_pixel <> 1 Then
-            MsgBox("Invalid BMP file !" + Chr(13) + Chr(10) + "(number of bits per pixel must be 1)", MsgBoxStyle.OkOnly, "BMP file check")
+            MsgBox("Invalid BMP file !" + vbCrLf + "(number of bits per pixel must be 1)", MsgBoxStyle.OkOnly, "BMP file check")
             Exit Sub
         End If
         ' Saving becomes possible only after every header check has passed.
@@ -197,7 +197,7 @@ Public Class frmBmpConv
 
                 ' The start-marker line is padded with spaces to the same 288-character width as
                 ' the data lines.
-                Print(LCD_FILENB, "$F01" + Space(284) + "@" + Chr(13) + Chr(10))
+                Print(LCD_FILENB, "$F01" + Space(284) + "@" + vbCrLf)
 
                 For i = 0 To Len(img_string) - 1 Step 288
                     SheetData = Mid(img_string, i + 1, 288)
@@ -205,7 +205,7 @@ Public Class frmBmpConv
                     If Len(SheetData) < 288 Then
                         SheetData = SheetData + Replace(Space(288 - Len(SheetData)), " ", "0")
                     End If
-                    Print(LCD_FILENB, SheetData + "@" + Chr(13) + Chr(10))
+                    Print(LCD_FILENB, SheetData + "@" + vbCrLf)
                 Next i
 
                 ' Chr(4) marks the end of the data after the last line.
@@ -215,7 +215,7 @@ Public Class frmBmpConv
 
             Else
 
-                Print(LCD_FILENB, "$F01                                                                                                                                                                                            @" + Chr(13) + Chr(10))
+                Print(LCD_FILENB, "$F01                                                                                                                                                                                            @" + vbCrLf)
 
                 ' Lines here are 192 characters, which holds two rows only for a width of 384
                 ' pixels.
@@ -224,7 +224,7 @@ Public Class frmBmpConv
                     If Len(SheetData) < 192 Then
                         SheetData = SheetData + Replace(Space(192 - Len(SheetData)), " ", "0")
                     End If
-                    Print(LCD_FILENB, SheetData + "@" + Chr(13) + Chr(10))
+                    Print(LCD_FILENB, SheetData + "@" + vbCrLf)
                 Next i
 
                 Print(LCD_FILENB, Chr(4))
@@ -233,7 +233,7 @@ Public Class frmBmpConv
             End If
 
 
-            MsgBox("Write completed : " + Chr(13) + Chr(10) + SaveFileDialog.FileName, MsgBoxStyle.OkOnly, "Save file")
+            MsgBox("Write completed : " + vbCrLf + SaveFileDialog.FileName, MsgBoxStyle.OkOnly, "Save file")
 
         End If
 
