@@ -49,7 +49,6 @@ Public Class frmtxtImage
         PicMerge.Width = CInt(ListBox1.SelectedItem)
         PicMerge.Height = 400
         PicMerge.Image.Save("c:\final.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
-        ' This and the path loaded below name one file.
         ConvrtBit("c:\hlogo.bmp", CShort(ListBox1.SelectedItem), 400)
         PicMerge.Image = New Bitmap("c:\hlogo.bmp")
         AutosizeImage("c:\hlogo.bmp", PicMerge, PictureBoxSizeMode.AutoSize)
